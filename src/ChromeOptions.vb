@@ -6,7 +6,6 @@ Imports OpenQA.Selenium.Chrome
 ''' COM-visible wrapper over Selenium's Chrome options. Each member forwards to CO, so all state
 ''' lives in that inner object.
 ''' </summary>
-<ClassInterface(ClassInterfaceType.None)>
 <ComClass(InterfaceShadows:=True)>
 Public Class ChromeOptions
     Public CO As OpenQA.Selenium.Chrome.ChromeOptions

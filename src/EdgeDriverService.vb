@@ -4,7 +4,6 @@ Imports OpenQA.Selenium.Edge
 ''' Wrapper over Selenium's Edge driver service. EDS is Nothing until CreateDefaultService runs, so
 ''' every other member, Dispose included, throws NullReferenceException before that call.
 ''' </summary>
-<ClassInterface(ClassInterfaceType.None)>
 <ComClass(InterfaceShadows:=True)>
 Public Class EdgeDriverService
     Public EDS As OpenQA.Selenium.Edge.EdgeDriverService

@@ -5,7 +5,6 @@ Imports OpenQA.Selenium.Edge
 ''' Wrapper over Selenium's Edge options. EO is built in the constructor, so members work straight
 ''' after creation.
 ''' </summary>
-<ClassInterface(ClassInterfaceType.None)>
 <ComClass(InterfaceShadows:=True)>
 Public Class EdgeOptions
     Public EO As OpenQA.Selenium.Edge.EdgeOptions

@@ -4,7 +4,6 @@ Imports OpenQA.Selenium.Firefox
 ''' Same lifecycle as the Edge service wrapper. FDS is Nothing until CreateDefaultService runs, and
 ''' every member, Dispose included, throws NullReferenceException before that.
 ''' </summary>
-<ClassInterface(ClassInterfaceType.None)>
 <ComClass(InterfaceShadows:=True)>
 Public Class FirefoxDriverService
     Public FDS As OpenQA.Selenium.Firefox.FirefoxDriverService

@@ -3,7 +3,6 @@ Imports System.Runtime.InteropServices
 ''' Wraps a Selenium IOptions. IOp must be set before use. Each member builds a fresh wrapper around
 ''' what IOp returns, so wrappers keep no state of their own.
 ''' </summary>
-<ClassInterface(ClassInterfaceType.None)>
 <ComClass(InterfaceShadows:=True)>
 Public Class IOptions
 

@@ -3,7 +3,6 @@ Imports System.Runtime.InteropServices
 ''' Wraps a Selenium ITargetLocator for switching frames, windows and alerts. ITL must be set before
 ''' any member is used.
 ''' </summary>
-<ClassInterface(ClassInterfaceType.None)>
 <ComClass(InterfaceShadows:=True)>
 Public Class ITargetLocator
     ''' <include file='doc.xml' path='doc/Windows/Public/Member[@name="P:OpenQA.Selenium.ITargetLocator.ITargetLocator"]/*'/>

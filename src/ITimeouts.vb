@@ -3,7 +3,6 @@ Imports System.Runtime.InteropServices
 ''' Wraps a Selenium ITimeouts and exposes each timeout as whole seconds. IT must be set before any
 ''' member is used, which IOptions.Timeouts does.
 ''' </summary>
-<ClassInterface(ClassInterfaceType.None)>
 <ComClass(InterfaceShadows:=True)>
 Public Class ITimeouts
     ''' <include file='doc.xml' path='doc/Windows/Public/Member[@name="F:OpenQA.Selenium.ITimeouts.*"]/*'/>

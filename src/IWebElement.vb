@@ -4,7 +4,6 @@ Imports OpenQA.Selenium.Support.UI
 Imports OpenQA.Selenium.Interactions
 
 
-<ClassInterface(ClassInterfaceType.None)>
 <ComClass(InterfaceShadows:=True)>
 Public Class IWebElement
 

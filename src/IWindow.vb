@@ -5,7 +5,6 @@ Imports System.Runtime.InteropServices
 ''' Wraps the browser window of a Selenium IOptions. IW must be set before use, which
 ''' IOptions.Window does.
 ''' </summary>
-<ClassInterface(ClassInterfaceType.None)>
 <ComClass(InterfaceShadows:=True)>
 Public Class IWindow
     ''' <include file='doc.xml' path='doc/Windows/Public/Member[@name="P:OpenQA.Selenium.IWindow.*"]/*'/>

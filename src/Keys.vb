@@ -6,7 +6,6 @@ Imports OpenQA.Selenium
 ''' to an element. For example, Control followed by "a" selects all. No state is held, so one
 ''' instance can be shared.
 ''' </summary>
-<ClassInterface(ClassInterfaceType.None)>
 <ComClass(InterfaceShadows:=True)>
 Public Class Keys
     ''' <summary>

@@ -4,7 +4,6 @@ Imports System.Runtime.InteropServices
 ''' ODS is Nothing until CreateDefaultService runs, and every other member dereferences it.
 ''' CreateDefaultService must therefore be called first.
 ''' </summary>
-<ClassInterface(ClassInterfaceType.None)>
 <ComClass(InterfaceShadows:=True)>
 Public Class OperaDriverService
     Public ODS As OpenQA.Selenium.Opera.OperaDriverService
