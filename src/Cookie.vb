@@ -5,7 +5,6 @@ Imports OpenQA.Selenium
 ''' Ck stays Nothing until Create runs, so reading any property before that throws
 ''' NullReferenceException.
 ''' </summary>
-<ClassInterface(ClassInterfaceType.None)>
 <ComClass(InterfaceShadows:=True)>
 Public Class Cookie
     Public Ck As OpenQA.Selenium.Cookie = Nothing
@@ -16,7 +15,8 @@ Public Class Cookie
     End Property
     Public ReadOnly Property Expiry As DateTime
         Get
-            Return Ck.Expiry
+            ' A cookie without expiry gives #1/1/2000#, the value Create takes for "no expiry".
+            Return Ck.Expiry.GetValueOrDefault(#1/1/2000#)
         End Get
     End Property
     Public ReadOnly Property IsHttpOnly As Boolean
