@@ -11,7 +11,7 @@ dotnet build tests/SeleniumBasic.Tests.vbproj -v q -nologo
 runner=$(find ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 -name xunit.console.exe)
 status=0
 log=$(mktemp)
-mono "$runner" tests/bin/Debug/net48/SeleniumBasic.Tests.dll -parallel none | tee "$log" || status=$?
+mono "$runner" tests/bin/Debug/net48/SeleniumBasic.Tests.dll -parallel none -noshadow | tee "$log" || status=$?
 # The runner's summary as the plain closing line: N passed, N failed, N skipped.
 sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' "$log" |
   awk '{ print $1 - $2 - $3 - $4 " passed, " $2 + $3 " failed, " $4 " skipped" }'

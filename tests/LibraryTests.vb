@@ -1,5 +1,3 @@
-Imports Xunit
-
 ''' <summary>
 ''' The jobs that need no browser, through objects made by ProgId and late binding, as a macro makes them.
 ''' </summary>
