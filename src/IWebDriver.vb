@@ -18,6 +18,40 @@ Public Class IWebDriver
         IWD = New OpenQA.Selenium.Chrome.ChromeDriver(options.CO)
     End Sub
 
+    ''' <summary>
+    ''' Each of these starts its browser on the given service and options. Without a service, Selenium's default one
+    ''' (its driver file found in the current folder or on PATH); without options, a new wrapper's.
+    ''' </summary>
+    Public Sub StartEdge(Optional ByVal service As EdgeDriverService = Nothing, Optional ByVal options As EdgeOptions = Nothing)
+        If service Is Nothing Then service = New EdgeDriverService : service.CreateDefaultService()
+        If options Is Nothing Then options = New EdgeOptions
+        IWD = New OpenQA.Selenium.Edge.EdgeDriver(service.EDS, options.EO)
+    End Sub
+
+    Public Sub StartFirefox(Optional ByVal service As FirefoxDriverService = Nothing, Optional ByVal options As FirefoxOptions = Nothing)
+        If service Is Nothing Then service = New FirefoxDriverService : service.CreateDefaultService()
+        If options Is Nothing Then options = New FirefoxOptions
+        IWD = New OpenQA.Selenium.Firefox.FirefoxDriver(service.FDS, options.FO)
+    End Sub
+
+    Public Sub StartInternetExplorer(Optional ByVal service As InternetExplorerDriverService = Nothing, Optional ByVal options As InternetExplorerOptions = Nothing)
+        If service Is Nothing Then service = New InternetExplorerDriverService : service.CreateDefaultService()
+        If options Is Nothing Then options = New InternetExplorerOptions
+        IWD = New OpenQA.Selenium.IE.InternetExplorerDriver(service.IEDS, options.IEO)
+    End Sub
+
+    Public Sub StartOpera(Optional ByVal service As OperaDriverService = Nothing, Optional ByVal options As OperaOptions = Nothing)
+        If service Is Nothing Then service = New OperaDriverService : service.CreateDefaultService()
+        If options Is Nothing Then options = New OperaOptions
+        IWD = New OpenQA.Selenium.Opera.OperaDriver(service.ODS, options.OO)
+    End Sub
+
+    Public Sub StartSafari(Optional ByVal service As SafariDriverService = Nothing, Optional ByVal options As SafariOptions = Nothing)
+        If service Is Nothing Then service = New SafariDriverService : service.CreateDefaultService()
+        If options Is Nothing Then options = New SafariOptions
+        IWD = New OpenQA.Selenium.Safari.SafariDriver(service.SDS, options.SO)
+    End Sub
+
     Public Property Url As String
         Get
             Return IWD.Url
