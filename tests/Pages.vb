@@ -6,10 +6,7 @@ Public Module Pages
     Public ReadOnly Root As String = Serve(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "pages"))
 
     Private Function Serve(folder As String) As String
-        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        probe.Start()
-        Dim address = "http://127.0.0.1:" & CType(probe.LocalEndpoint, Net.IPEndPoint).Port & "/"
-        probe.Stop()
+        Dim address = "http://127.0.0.1:" & FreePort() & "/"
         Dim listener As New Net.HttpListener
         listener.Prefixes.Add(address)
         listener.Start()
@@ -30,6 +27,13 @@ Public Module Pages
             End Sub) With {.IsBackground = True}
         server.Start()
         Return address
+    End Function
+
+    Public Function FreePort() As Integer
+        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        probe.Start()
+        FreePort = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
+        probe.Stop()
     End Function
 
     ''' <summary>
