@@ -8,7 +8,8 @@ if ! command -v mono >/dev/null || ! command -v chromium >/dev/null || ! command
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete chromium chromium-driver >/dev/null
 fi
 dotnet build tests/SeleniumBasic.Tests.vbproj -v q -nologo
-runner=$(find ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 -name xunit.console.exe)
+packages=$(dotnet nuget locals global-packages -l | sed "s/^global-packages: //")
+runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 status=0
 log=$(mktemp)
 mono "$runner" tests/bin/Debug/net48/SeleniumBasic.Tests.dll -parallel none -noshadow | tee "$log" || status=$?

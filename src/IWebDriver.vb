@@ -10,8 +10,8 @@ Public Class IWebDriver
     Public IWD As OpenQA.Selenium.IWebDriver = Nothing
 
     ''' <summary>
-    ''' Starts Chrome with the given options, or a new ChromeOptions wrapper's; chromedriver is found
-    ''' in the current folder or on PATH.
+    ''' Starts Chrome with the given options, or a new ChromeOptions wrapper's, on Selenium's default
+    ''' service, which finds chromedriver beside the program or on PATH.
     ''' </summary>
     Public Sub StartChrome(Optional ByVal options As ChromeOptions = Nothing)
         If options Is Nothing Then options = New ChromeOptions
@@ -19,8 +19,8 @@ Public Class IWebDriver
     End Sub
 
     ''' <summary>
-    ''' Each of these starts its browser on the given service and options. Without a service, Selenium's default one
-    ''' (its driver file found in the current folder or on PATH); without options, a new wrapper's.
+    ''' Each of these starts its browser on the given service and options. Without a service, Selenium's default one,
+    ''' which looks for its driver file itself; without options, a new wrapper's.
     ''' </summary>
     Public Sub StartEdge(Optional ByVal service As EdgeDriverService = Nothing, Optional ByVal options As EdgeOptions = Nothing)
         If service Is Nothing Then service = New EdgeDriverService : service.CreateDefaultService()

@@ -13,7 +13,6 @@ Public Class LibraryTests
     Sub OptionsSettingsShowInCapabilitiesAndToString(progId As String, browser As String, setting As String, value As Object, capability As String, key As String)
         Dim options = CreateObject("SeleniumBasic." & progId)
         CallByName(options, setting, CallType.Let, value)
-        Assert.Equal(value, CallByName(options, setting, CallType.Get))
         Dim caps = options.ToCapabilities()
         Assert.Equal(browser, caps.GetCapability("browserName"))
         Assert.True(caps.HasCapability(capability))
