@@ -18,9 +18,10 @@ Module Program
         Dim port = args.Select(Function(a, i) If(a.StartsWith("--port="), a.Substring(7), If(a = "--port", args(i + 1), Nothing))).First(Function(p) p IsNot Nothing)
         Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         probe.Start()
-        Dim chromedriver = "http://127.0.0.1:" & CType(probe.LocalEndpoint, Net.IPEndPoint).Port
+        Dim chromedriverPort = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
         probe.Stop()
-        Dim group = Process.Start(New ProcessStartInfo("/bin/sh", "-c '" & Watcher & "' watcher " & chromedriver.Split(":"c)(2)) With {.UseShellExecute = False, .RedirectStandardInput = True})
+        Dim chromedriver = "http://127.0.0.1:" & chromedriverPort
+        Dim group = Process.Start(New ProcessStartInfo("/bin/sh", "-c '" & Watcher & "' watcher " & chromedriverPort) With {.UseShellExecute = False, .RedirectStandardInput = True})
         ' Requests wait in the listener's queue until chromedriver answers.
         Dim listener As New Net.HttpListener
         listener.Prefixes.Add("http://localhost:" & port & "/")
