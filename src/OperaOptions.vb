@@ -14,10 +14,10 @@ Public Class OperaOptions
 
     Public Property AcceptInsecureCertificates As Boolean
         Get
-            Return CType(OO, DriverOptions).AcceptInsecureCertificates
+            Return OO.AcceptInsecureCertificates
         End Get
         Set(value As Boolean)
-            CType(OO, DriverOptions).AcceptInsecureCertificates=value
+            OO.AcceptInsecureCertificates=value
         End Set
     End Property
     ''' <summary>
@@ -71,17 +71,17 @@ Public Class OperaOptions
     ''' </summary>
     Public Property BrowserName as string
         Get
-            BrowserName=CType(OO, DriverOptions).BrowserName
+            BrowserName=OO.BrowserName
         End Get
         Set(value As string)
         End Set
     End Property
     Public Property BrowserVersion as string
         Get
-            BrowserVersion=CType(OO, DriverOptions).BrowserVersion
+            BrowserVersion=OO.BrowserVersion
         End Get
         Set(value As string)
-            CType(OO, DriverOptions).BrowserVersion=value
+            OO.BrowserVersion=value
         End Set
     End Property
     Public Property DebuggerAddress As string
@@ -117,10 +117,10 @@ Public Class OperaOptions
     End Property
     Public Property PlatformName as string
         Get
-            PlatformName=CType(OO, DriverOptions).PlatformName
+            PlatformName=OO.PlatformName
         End Get
         Set(value As string)
-            CType(OO, DriverOptions).PlatformName=value
+            OO.PlatformName=value
         End Set
     End Property
     ''' <summary>
@@ -130,10 +130,10 @@ Public Class OperaOptions
     Public Property Proxy As Proxy
         Get
             Proxy = new Proxy
-            Proxy.P =  CType(OO, DriverOptions).Proxy
+            Proxy.P =  OO.Proxy
         End Get
         Set(value as Proxy)
-             CType(OO, DriverOptions).Proxy=value.P
+             OO.Proxy=value.P
         End Set
     End Property
     Public Function ToCapabilities() as ICapabilities
@@ -141,7 +141,7 @@ Public Class OperaOptions
         ToCapabilities.IC=OO.ToCapabilities      
     End Function
     Public Overrides Function ToString() as string
-        Return CType(OO, DriverOptions).ToString
+        Return OO.ToString
 
     End Function
 End Class

@@ -14,10 +14,10 @@ Public Class SafariOptions
 
     Public Property AcceptInsecureCertificates As Boolean
         Get
-            Return CType(SO, DriverOptions).AcceptInsecureCertificates
+            Return SO.AcceptInsecureCertificates
         End Get
         Set(value As Boolean)
-            CType(SO, DriverOptions).AcceptInsecureCertificates=value
+            SO.AcceptInsecureCertificates=value
         End Set
     End Property
     Public Sub AddAdditionalCapability(capabilityName As String, capabilityValue As object)
@@ -37,10 +37,10 @@ Public Class SafariOptions
     End Property
     Public Property BrowserVersion as string
         Get
-            BrowserVersion=CType(SO, DriverOptions).BrowserVersion
+            BrowserVersion=SO.BrowserVersion
         End Get
         Set(value As string)
-            CType(SO, DriverOptions).BrowserVersion=value
+            SO.BrowserVersion=value
         End Set
     End Property
     Public Property EnableAutomaticInspection As Boolean
