@@ -47,7 +47,6 @@ Public Class ITargetLocator
             ' trapping an error. Other exceptions still propagate.
             RetV.IA = ITL.Alert
         Catch ex As OpenQA.Selenium.NoAlertPresentException
-            RetV.IA = Nothing
             RetV = Nothing
         End Try
         Return RetV

@@ -99,7 +99,6 @@ Public Class IWebElement
         Try
             WE.IWE = IWE.FindElement(by)
         Catch e As OpenQA.Selenium.NoSuchElementException
-            WE.IWE = Nothing
             WE = Nothing
         End Try
     End Sub

@@ -19,13 +19,11 @@ Public Class Screenshot
     end Sub
     Public ReadOnly Property AsBase64EncodedString As string
         Get
-            AsBase64EncodedString=""
             AsBase64EncodedString = S.AsBase64EncodedString
         end Get
     end Property 
     Public ReadOnly Property AsByteArray As byte()
         Get
-            AsByteArray = new Byte(){}
             AsByteArray = s.AsByteArray
         end Get
     end Property 
