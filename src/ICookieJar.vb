@@ -9,35 +9,35 @@ Public Class ICookieJar
     Public ICJ As OpenQA.Selenium.ICookieJar = Nothing
 
     Public Function AllCookies() As Cookie()
-        ' Ret_Jar is walked twice, first by Count to size the array and then by For Each to fill
+        ' jarCookies is walked twice, first by Count to size the array and then by For Each to fill
         ' it.
-        Dim Ret_Jar As Collections.Generic.IEnumerable(Of OpenQA.Selenium.Cookie) = ICJ.AllCookies()
-        Dim Count As Integer = 0
+        Dim jarCookies As Collections.Generic.IEnumerable(Of OpenQA.Selenium.Cookie) = ICJ.AllCookies()
+        Dim index As Integer = 0
         ' The upper bound is Count - 1. An empty jar gives a zero-length array, and three cookies
         ' give bounds 0 to 2.
-        Dim FinCookie(Ret_Jar.Count - 1) As Cookie
-        For Each cook As OpenQA.Selenium.Cookie In Ret_Jar
-            FinCookie(Count) = New Cookie
-            FinCookie(Count).Ck = cook
-            Count += 1
+        Dim wrappers(jarCookies.Count - 1) As Cookie
+        For Each jarCookie As OpenQA.Selenium.Cookie In jarCookies
+            wrappers(index) = New Cookie
+            wrappers(index).Ck = jarCookie
+            index += 1
         Next
-        Return FinCookie
+        Return wrappers
     End Function
 
     Public Function GetCookieNamed(ByVal name As String) As Cookie
-        Dim Cook As New Cookie
+        Dim cookie As New Cookie
         ' A new wrapper is returned even when no cookie matches. Ck then holds whatever
         ' GetCookieNamed returned.
-        Cook.Ck = ICJ.GetCookieNamed(name)
-        Return Cook
+        cookie.Ck = ICJ.GetCookieNamed(name)
+        Return cookie
     End Function
 
-    Public Sub AddCookie(ByVal CK As Cookie)
-        ICJ.AddCookie(CK.Ck)
+    Public Sub AddCookie(ByVal cookie As Cookie)
+        ICJ.AddCookie(cookie.Ck)
     End Sub
 
-    Public Sub DeleteCookie(ByVal CK As Cookie)
-        ICJ.DeleteCookie(CK.Ck)
+    Public Sub DeleteCookie(ByVal cookie As Cookie)
+        ICJ.DeleteCookie(cookie.Ck)
     End Sub
 
     Public Sub DeleteCookieNamed(ByVal name As String)
