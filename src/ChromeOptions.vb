@@ -99,15 +99,15 @@ Public Class ChromeOptions
     ''' given, with no range checks.
     ''' </summary>
     Public Sub EnableMobileEmulation_deviceSettings(EnableTouchEvents As Boolean, Width As Integer, Height As Integer, PixelRatio As Double, UserAgent As String)
-        Dim x As New ChromeMobileEmulationDeviceSettings()
-        With x
+        Dim settings As New ChromeMobileEmulationDeviceSettings()
+        With settings
             .EnableTouchEvents = EnableTouchEvents
             .Width = Width
             .Height = Height
             .PixelRatio = PixelRatio
             .UserAgent = UserAgent
         End With
-        CO.EnableMobileEmulation(x)
+        CO.EnableMobileEmulation(settings)
     End Sub
     Public Sub EnableMobileEmulation(deviceName As String)
         CO.EnableMobileEmulation(deviceName)
