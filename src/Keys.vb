@@ -270,78 +270,67 @@ Public Class Keys
         End Get
     End Property
 
-    'Null
     Public Shadows ReadOnly Property [Null] As String
         Get
             Return OpenQA.Selenium.Keys.Null
         End Get
     End Property
 
-    'NumberPad0
-    Public Shadows ReadOnly Property numberpad0 As String
+    Public Shadows ReadOnly Property NumberPad0 As String
         Get
             Return OpenQA.Selenium.Keys.NumberPad0
         End Get
     End Property
 
-    'NumberPad1
-    Public Shadows ReadOnly Property numberpad1 As String
+    Public Shadows ReadOnly Property NumberPad1 As String
         Get
             Return OpenQA.Selenium.Keys.NumberPad1
         End Get
     End Property
 
-    'NumberPad2
-    Public Shadows ReadOnly Property numberpad2 As String
+    Public Shadows ReadOnly Property NumberPad2 As String
         Get
             Return OpenQA.Selenium.Keys.NumberPad2
         End Get
     End Property
 
-    'NumberPad3
-    Public Shadows ReadOnly Property numberpad3 As String
+    Public Shadows ReadOnly Property NumberPad3 As String
         Get
             Return OpenQA.Selenium.Keys.NumberPad3
         End Get
     End Property
 
-    'NumberPad4
-    Public Shadows ReadOnly Property numberpad4 As String
+    Public Shadows ReadOnly Property NumberPad4 As String
         Get
             Return OpenQA.Selenium.Keys.NumberPad4
         End Get
     End Property
 
-    'NumberPad5
-    Public Shadows ReadOnly Property numberpad5 As String
+    Public Shadows ReadOnly Property NumberPad5 As String
         Get
             Return OpenQA.Selenium.Keys.NumberPad5
         End Get
     End Property
 
-    'NumberPad6
-    Public Shadows ReadOnly Property numberpad6 As String
+    Public Shadows ReadOnly Property NumberPad6 As String
         Get
             Return OpenQA.Selenium.Keys.NumberPad6
         End Get
     End Property
 
-    'NumberPad7
-    Public Shadows ReadOnly Property numberpad7 As String
+    Public Shadows ReadOnly Property NumberPad7 As String
         Get
             Return OpenQA.Selenium.Keys.NumberPad7
         End Get
     End Property
 
-    'NumberPad8
-    Public Shadows ReadOnly Property numberpad8 As String
+    Public Shadows ReadOnly Property NumberPad8 As String
         Get
             Return OpenQA.Selenium.Keys.NumberPad8
         End Get
     End Property
 
-    'NumberPad9
-    Public Shadows ReadOnly Property numberpad9 As String
+    Public Shadows ReadOnly Property NumberPad9 As String
         Get
             Return OpenQA.Selenium.Keys.NumberPad9
         End Get
