@@ -21,7 +21,7 @@ Public Class Chrome
 End Class
 
 ''' <summary>
-''' The jobs that need a browser, through IWebDriver and the wrappers it hands on, on the pages under pages/.
+''' Tests of what needs a browser, through IWebDriver and the wrappers it hands on, on the pages under pages/.
 ''' </summary>
 Public Class ChromeTests
     Implements IClassFixture(Of Chrome)

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The jobs that need no browser, through objects made by ProgId and late binding, as a macro makes them.
+''' Tests of what needs no browser, through objects made by ProgId and late binding, as a macro makes them.
 ''' </summary>
 Public Class LibraryTests
 
