@@ -182,9 +182,8 @@ Public Class IWebElement
     Public Function GetScreenshot() As Screenshot
         ' CType raises InvalidCastException if the underlying element does not implement
         ' ITakesScreenshot.
-        Dim ss As OpenQA.Selenium.ITakesScreenshot = CType(IWE, OpenQA.Selenium.ITakesScreenshot)
         GetScreenshot = New Screenshot()
-        GetScreenshot.S = ss.GetScreenshot()
+        GetScreenshot.S = CType(IWE, OpenQA.Selenium.ITakesScreenshot).GetScreenshot()
     End Function
 
     Dim SE As SelectElement
